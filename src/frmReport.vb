@@ -70,6 +70,9 @@ Public Class frmReport
         Dim i As Integer
         Try
             report = New FastReport.Report
+            reportpath = Application.StartupPath & "\BaoCao\Reports\" & cboDSReport.SelectedValue
+
+            report.Load(reportpath)
             report.RegisterData(dset)
 
             ' Sources are enabled after registering so the designer can bind the layout to every
@@ -78,10 +81,8 @@ Public Class frmReport
                 CType(report.GetDataSource(dset.Tables(i).TableName), FastReport.Data.DataComponentBase).Enabled = True
             Next
 
-            reportpath = Application.StartupPath & "\BaoCao\Reports\" & cboDSReport.SelectedValue
-
-            report.Load(reportpath)
             report.Design()
+            report.Dispose()
 
         Catch ex As Exception
             MessageBox.Show("Lỗi:" & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)

@@ -21,11 +21,13 @@ Public Class Report
         Return sources.Find(Function(s) s.Name = name)
     End Function
 
-    ''' <summary>Reads the layout, an XML document; fails when the file is missing or not XML.</summary>
+    ''' <summary>Reads the layout, an XML document; fails when the file is missing or not XML.
+    ''' Like the engine, it replaces the report, so data registered before it is gone.</summary>
     Public Sub Load(ByVal fileName As String)
         Dim layout As New XmlDocument
         layout.Load(fileName)
         file = fileName
+        sources.Clear()
     End Sub
 
     Public Sub Print()
