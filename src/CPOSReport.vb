@@ -15,7 +15,7 @@ Public Class CPOSReport
 
             ' Every table of the copy is enabled so a layout can bind to any of them.
             For i = 0 To dset.Tables.Count - 1
-                CType(report.GetDataSource(dset.Tables(i).TableName), FastReport.Data.DataComponentBase).Enabled = True
+                report.GetDataSource(dset.Tables(i).TableName).Enabled = True
             Next
         Catch ex As Exception
             Throw ex

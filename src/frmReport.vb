@@ -78,7 +78,7 @@ Public Class frmReport
             ' Sources are enabled after registering so the designer can bind the layout to every
             ' table.
             For i = 0 To dset.Tables.Count - 1
-                CType(report.GetDataSource(dset.Tables(i).TableName), FastReport.Data.DataComponentBase).Enabled = True
+                report.GetDataSource(dset.Tables(i).TableName).Enabled = True
             Next
 
             report.Design()
