@@ -92,8 +92,6 @@ Public Class frmReport
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
 
         Dim reportpath As String
-        Dim reportpath1 As String
-        Dim reportpath2 As String
         Dim i As Integer
         Try
             ' The control's minimum is 1, so this branch and the one below cover every value.
@@ -115,8 +113,8 @@ Public Class frmReport
                 ' Preview ignores the copy count and shows the report once.
                 If radPreview.Checked = True Then
                     report = New FastReport.Report
-                    reportpath1 = Application.StartupPath & "\BaoCao\Reports\" & cboDSReport.SelectedValue
-                    report.Load(reportpath1)
+                    reportpath = Application.StartupPath & "\BaoCao\Reports\" & cboDSReport.SelectedValue
+                    report.Load(reportpath)
                     report.RegisterData(dset)
                     report.PrintSettings.Printer = cboMayIn.Text
                     report.Show()
@@ -126,8 +124,8 @@ Public Class frmReport
                     ' three jobs without a printer dialog.
                     For i = 1 To numSoLanIn.Value
                         report = New FastReport.Report
-                        reportpath2 = Application.StartupPath & "\BaoCao\Reports\" & cboDSReport.SelectedValue
-                        report.Load(reportpath2)
+                        reportpath = Application.StartupPath & "\BaoCao\Reports\" & cboDSReport.SelectedValue
+                        report.Load(reportpath)
                         report.RegisterData(dset)
                         report.PrintSettings.Printer = cboMayIn.Text
                         report.PrintSettings.ShowDialog = False
