@@ -159,8 +159,7 @@ Public Class frmReport
             obj.Add_MyParametersCommand("@lang", SqlDbType.NVarChar, lang)
             ' A Nothing report type is sent as an empty string rather than a null parameter.
             obj.Add_MyParametersCommand("@LoaiBaoCao", SqlDbType.NVarChar, If(LoaiBC, ""))
-            Dim dt As DataTable = obj.ExecCommand_ReturnTable(obj.Get_NewCommand)
-            Return dt
+            Return obj.ExecCommand_ReturnTable(obj.Get_NewCommand)
         Catch ex As Exception
             Throw ex
         End Try
