@@ -1,6 +1,6 @@
 Public Class CPOSReportTests
 
-    ' Job 5: the order's tables are registered in the report and every one is enabled.
+    ' The order's tables are registered in the report and every one is enabled.
     <Fact>
     Public Sub DonDatHangBan_EnablesEveryTable()
         Dim ds As New DataSet
